@@ -8,6 +8,9 @@ Partial Class Form1
         If disposing AndAlso components IsNot Nothing Then
             components.Dispose()
         End If
+        If disposing AndAlso notifyIcon1 IsNot Nothing Then
+            notifyIcon1.Dispose()
+        End If
         MyBase.Dispose(disposing)
     End Sub
 

@@ -17,7 +17,7 @@ Public Class Form1
 
     End Sub
     Shared Sub Main()
-        Application.Run(Form1)
+        Application.Run(New Form1)
 
     End Sub
 
@@ -141,9 +141,9 @@ Public Class Form1
     End Sub
 
     Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
-        ' Assigning the WithEvents field hooks notifyicon1_click to this new icon. Each tray
-        ' action creates a fresh icon.
-        notifyIcon1 = New OpenNETCF.Windows.Forms.NotifyIcon
+        ' The first tray action creates the icon; assigning the WithEvents field hooks
+        ' notifyicon1_click to it. Later tray actions show the same icon again.
+        If notifyIcon1 Is Nothing Then notifyIcon1 = New OpenNETCF.Windows.Forms.NotifyIcon
         notifyIcon1.Visible = True
         Me.Hide()
 

@@ -22,6 +22,10 @@ Namespace OpenNETCF.Windows.Forms
             End Set
         End Property
 
+        Public Sub Dispose()
+            trayIcon.Dispose()
+        End Sub
+
         Private Sub trayIcon_Click(ByVal sender As Object, ByVal e As EventArgs) Handles trayIcon.Click
             RaiseEvent Click(Me, e)
         End Sub
