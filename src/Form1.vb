@@ -36,9 +36,9 @@ Public Class Form1
         For Each p In plist
             ' Row order is {name, ID}. The kill handlers read the ID back from SubItems(1), so
             ' keep the columns in this order.
-            Dim pid As String = p.ProcessEXE.ToString
-            Dim peid As String = p.ProcessID.ToString
-            ListView1.Items.Add(New ListViewItem(New String() {pid, peid}))
+            Dim name As String = p.ProcessEXE.ToString
+            Dim pid As String = p.ProcessID.ToString
+            ListView1.Items.Add(New ListViewItem(New String() {name, pid}))
             ListView1.Update()
         Next
   
@@ -87,9 +87,9 @@ Public Class Form1
 
         Dim p As WinToolZone.Process
         For Each p In plist
-            Dim pid As String = p.ProcessEXE.ToString
-            Dim peid As String = p.ProcessID.ToString
-            ListView1.Items.Add(New ListViewItem(New String() {pid, peid}))
+            Dim name As String = p.ProcessEXE.ToString
+            Dim pid As String = p.ProcessID.ToString
+            ListView1.Items.Add(New ListViewItem(New String() {name, pid}))
             ListView1.Update()
         Next
         
@@ -128,9 +128,9 @@ Public Class Form1
 
         Dim p As WinToolZone.Process
         For Each p In plist
-            Dim pid As String = p.ProcessEXE.ToString
-            Dim peid As String = p.ProcessID.ToString
-            ListView1.Items.Add(New ListViewItem(New String() {pid, peid}))
+            Dim name As String = p.ProcessEXE.ToString
+            Dim pid As String = p.ProcessID.ToString
+            ListView1.Items.Add(New ListViewItem(New String() {name, pid}))
             ListView1.Update()
         Next
     End Sub
