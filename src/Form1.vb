@@ -54,7 +54,7 @@ Public Class Form1
         End If
         Dim removeid As UInteger
         ' Parses the ID text shown in the second column, e.g. "1234" becomes 1234.
-        removeid = CUInt(ListView1.FocusedItem.SubItems(1).Text.ToString)
+        removeid = CUInt(ListView1.FocusedItem.SubItems(1).Text)
         WinToolZone.Process.Kill(removeid)
         
         ' Re-reads the list so the ended process drops out of the view.
@@ -100,7 +100,7 @@ Public Class Form1
             Exit Sub
         End If
         Dim removeid As UInteger
-        removeid = CUInt(ListView1.FocusedItem.SubItems(1).Text.ToString)
+        removeid = CUInt(ListView1.FocusedItem.SubItems(1).Text)
         WinToolZone.Process.Kill(removeid)
         
         Dim plist As WinToolZone.ProcessCollection = WinToolZone.Process.CEProcessList
